@@ -13,15 +13,11 @@ Public Class frmMain
 
     Private Sub btnRemoveFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveFiles.Click
         Dim x As Integer
-        While x < lstFiles.Items.Count
+        For x = lstFiles.Items.Count - 1 To 0 Step -1
             If lstFiles.GetSelected(x) Then
-                lstFiles.Items.Remove(lstFiles.Items(x))
-                ' Removing shifts the later indices down, so the scan restarts from the top; the
-                ' increment below brings x back to 0.
-                x = -1
+                lstFiles.Items.RemoveAt(x)
             End If
-            x = x + 1
-        End While
+        Next
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -28,4 +28,18 @@ Public Class FormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RemoveSelectedKeepsOnlyUnselectedEntries()
+        Using form As New frmMain()
+            form.Show()
+            Dim list As ListBox = Control(form, "lstFiles")
+            list.Items.AddRange({"one", "two", "three", "four"})
+            list.SetSelected(0, True)
+            list.SetSelected(1, True)
+            list.SetSelected(3, True)
+            CType(Control(form, "btnRemoveFiles"), Button).PerformClick()
+            Assert.Equal({"three"}, list.Items.Cast(Of String)())
+        End Using
+    End Sub
+
 End Class
