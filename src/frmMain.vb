@@ -137,9 +137,9 @@ Public Class frmMain
 
     Private Function getPath(ByVal strFilename As String) As String
         Dim ret As String = ""
-        ' The result keeps the trailing backslash and is empty when there is none.
+        ' The result keeps the trailing separator and is empty when there is none.
         For x As Integer = strFilename.Length To 1 Step -1
-            If Mid(strFilename, x, 1) = "\" Then
+            If Mid(strFilename, x, 1) = IO.Path.DirectorySeparatorChar Then
                 ret = strFilename.Substring(0, x)
                 Return ret
             End If
@@ -150,8 +150,8 @@ Public Class frmMain
     Private Function getFilename(ByVal strFilename As String) As String
         Dim ret As String = ""
         For x As Integer = strFilename.Length To 1 Step -1
-            If Mid(strFilename, x, 1) = "\" Then
-                ' The result is the text after the last backslash and is empty when there is none.
+            If Mid(strFilename, x, 1) = IO.Path.DirectorySeparatorChar Then
+                ' The result is the text after the last separator and is empty when there is none.
                 ret = strFilename.Substring(x, strFilename.Length - x)
                 Return ret
             End If

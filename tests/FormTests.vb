@@ -42,4 +42,35 @@ Public Class FormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BeginWritesTrimmedCopiesBesideSources()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(folder)
+        Try
+            Dim big(2500000) As Byte
+            Call New Random(7).NextBytes(big)
+            ' big.bin spans several 1 MB chunks; four.txt is no longer than the trim count.
+            Dim contents As New Dictionary(Of String, Byte()) From {
+                {"hello.txt", Text.Encoding.ASCII.GetBytes("Hello, world!" & vbLf)},
+                {"big.bin", big},
+                {"four.txt", Text.Encoding.ASCII.GetBytes("abcd")}}
+            Using form As New frmMain()
+                form.Show()
+                For Each name As String In contents.Keys
+                    File.WriteAllBytes(Path.Combine(folder, name), contents(name))
+                    CType(Control(form, "lstFiles"), ListBox).Items.Add(Path.Combine(folder, name))
+                Next
+                CType(Control(form, "tbBufferSize"), TrackBar).Value = 1
+                Control(form, "txtTrimBytes").Text = "4"
+                CType(Control(form, "btnBegin"), Button).PerformClick()
+            End Using
+            For Each name As String In contents.Keys
+                Dim expected As Byte() = contents(name).Take(Math.Max(0, contents(name).Length - 4)).ToArray()
+                Assert.Equal(expected, File.ReadAllBytes(Path.Combine(folder, "trim_" & name)))
+            Next
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class
