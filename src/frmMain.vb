@@ -40,6 +40,7 @@ Public Class frmMain
         If btnBegin.Text = "Begin" Then
             btnBegin.Text = "Abort"
             doTrim()
+            btnBegin.Text = "Begin"
         Else
             btnBegin.Text = "Begin"
         End If

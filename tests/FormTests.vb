@@ -73,4 +73,32 @@ Public Class FormTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AbortStopsTheCopyAndBeginStartsAgain()
+        Dim source As String = Path.GetTempFileName()
+        Dim copy As String = Path.Combine(Path.GetDirectoryName(source), "trim_" & Path.GetFileName(source))
+        Try
+            File.WriteAllBytes(source, New Byte(2200000) {})
+            Using form As New frmMain()
+                form.Show()
+                Dim begin As Button = Control(form, "btnBegin")
+                CType(Control(form, "lstFiles"), ListBox).Items.Add(source)
+                CType(Control(form, "tbBufferSize"), TrackBar).Value = 1
+                Control(form, "txtTrimBytes").Text = "1"
+                ' The copy loop's DoEvents runs this queued click after the first chunk.
+                form.BeginInvoke(New MethodInvoker(AddressOf begin.PerformClick))
+                begin.PerformClick()
+                Assert.Equal(1054729, New FileInfo(copy).Length)
+                Assert.Contains("User aborted", Control(form, "txtLog").Text)
+                Assert.Equal("Begin", begin.Text)
+                begin.PerformClick()
+                Assert.Equal(2200000, New FileInfo(copy).Length)
+                Assert.Equal("Begin", begin.Text)
+            End Using
+        Finally
+            File.Delete(source)
+            File.Delete(copy)
+        End Try
+    End Sub
+
 End Class
