@@ -80,56 +80,54 @@ Public Class frmMain
                 tLog("Source: " & strSource)
                 tLog("Dest  : " & strDest)
 
-                Dim origStream, newStream As System.IO.FileStream
-                origStream = System.IO.File.OpenRead(strSource)
-                newStream = System.IO.File.Create(strDest)
+                Using origStream As System.IO.FileStream = System.IO.File.OpenRead(strSource),
+                      newStream As System.IO.FileStream = System.IO.File.Create(strDest)
 
-                Dim decCurrentReadSize, decCurrentStreamLoc, decTargetStreamLoc As Decimal
-                decCurrentReadSize = 0
-                decCurrentStreamLoc = 0
-                ' If the trim count reaches the file length, the target is zero or below, the
-                ' first pass exits, and the copy stays empty.
-                decTargetStreamLoc = origStream.Length - decTrimBytes
-                While 1 = 1
+                    Dim decCurrentReadSize, decCurrentStreamLoc, decTargetStreamLoc As Decimal
+                    decCurrentReadSize = 0
+                    decCurrentStreamLoc = 0
+                    ' If the trim count reaches the file length, the target is zero or below, the
+                    ' first pass exits, and the copy stays empty.
+                    decTargetStreamLoc = origStream.Length - decTrimBytes
+                    While 1 = 1
 
-                    'Abort?
-                    If btnBegin.Text <> "Abort" Then
-                        tLog("User aborted")
-                        origStream.Close()
-                        newStream.Close()
-                        Exit Sub
-                    End If
+                        'Abort?
+                        If btnBegin.Text <> "Abort" Then
+                            tLog("User aborted")
+                            origStream.Close()
+                            newStream.Close()
+                            Exit Sub
+                        End If
 
-                    ' Whole buffers are copied while they fit, then one last chunk sized to the
-                    ' remainder.
-                    If decCurrentStreamLoc + decBufferSize <= decTargetStreamLoc Then
-                        'Read in and write the buffer size if we can
-                        decCurrentReadSize = decBufferSize
-                    Else
-                        'otherwise read up to the buffer size
-                        decCurrentReadSize = decTargetStreamLoc - decCurrentStreamLoc
+                        ' Whole buffers are copied while they fit, then one last chunk sized to the
+                        ' remainder.
+                        If decCurrentStreamLoc + decBufferSize <= decTargetStreamLoc Then
+                            'Read in and write the buffer size if we can
+                            decCurrentReadSize = decBufferSize
+                        Else
+                            'otherwise read up to the buffer size
+                            decCurrentReadSize = decTargetStreamLoc - decCurrentStreamLoc
 
-                        'Clear buffer
-                        For x As Decimal = 0 To decBufferSize
-                            bFile(x) = 0
-                        Next
-                    End If
-                    If decCurrentReadSize < 1 Then Exit While
+                            'Clear buffer
+                            For x As Decimal = 0 To decBufferSize
+                                bFile(x) = 0
+                            Next
+                        End If
+                        If decCurrentReadSize < 1 Then Exit While
 
-                    'read from file and write to new file
-                    origStream.Read(bFile, 0, decCurrentReadSize)
-                    newStream.Write(bFile, 0, decCurrentReadSize)
+                        'read from file and write to new file
+                        origStream.Read(bFile, 0, decCurrentReadSize)
+                        newStream.Write(bFile, 0, decCurrentReadSize)
 
-                    ' Lets the Abort click run between chunks.
-                    Windows.Forms.Application.DoEvents()
-                    ' Progress is reported before the position advances, so it trails by one
-                    ' chunk.
-                    setProgress(decCurrentStreamLoc, decTargetStreamLoc)
+                        ' Lets the Abort click run between chunks.
+                        Windows.Forms.Application.DoEvents()
+                        ' Progress is reported before the position advances, so it trails by one
+                        ' chunk.
+                        setProgress(decCurrentStreamLoc, decTargetStreamLoc)
 
-                    decCurrentStreamLoc = decCurrentStreamLoc + decCurrentReadSize
-                End While
-                origStream.Close()
-                newStream.Close()
+                        decCurrentStreamLoc = decCurrentStreamLoc + decCurrentReadSize
+                    End While
+                End Using
             Next
             tLog("done")
         End If
