@@ -1,6 +1,8 @@
 Public Class frmMain
 
     Private Sub btnAddFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddFiles.Click
+        ' A trim that runs reads the list by index, so the list stays as it is until it ends.
+        If btnBegin.Text = "Abort" Then Exit Sub
         diagFileOpen.Filter = "All Files (*.*)|*.*"
         diagFileOpen.FileName = ""
         diagFileOpen.ShowDialog()
@@ -12,6 +14,8 @@ Public Class frmMain
     End Sub
 
     Private Sub btnRemoveFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveFiles.Click
+        ' A trim that runs reads the list by index, so the list stays as it is until it ends.
+        If btnBegin.Text = "Abort" Then Exit Sub
         Dim x As Integer
         For x = lstFiles.Items.Count - 1 To 0 Step -1
             If lstFiles.GetSelected(x) Then
