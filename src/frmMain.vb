@@ -54,7 +54,7 @@ Public Class frmMain
 
         Dim bFile As Byte()
         Dim decTrimBytes As Decimal
-        If decTrimBytes.TryParse(txtTrimBytes.Text, decTrimBytes) = False Then
+        If Decimal.TryParse(txtTrimBytes.Text, decTrimBytes) = False Then
             MsgBox("Invalid file size")
             Exit Sub
         Else
