@@ -139,37 +139,31 @@ Public Class frmMain
     End Sub
 
     Private Function getPath(ByVal strFilename As String) As String
-        Dim ret As String = ""
         ' The result keeps the trailing separator and is empty when there is none.
         For x As Integer = strFilename.Length To 1 Step -1
             If Mid(strFilename, x, 1) = IO.Path.DirectorySeparatorChar Then
-                ret = strFilename.Substring(0, x)
-                Return ret
+                Return strFilename.Substring(0, x)
             End If
         Next
-        Return ret
+        Return ""
     End Function
 
     Private Function getFilename(ByVal strFilename As String) As String
-        Dim ret As String = ""
         For x As Integer = strFilename.Length To 1 Step -1
             If Mid(strFilename, x, 1) = IO.Path.DirectorySeparatorChar Then
                 ' The result is the text after the last separator and is empty when there is none.
-                ret = strFilename.Substring(x, strFilename.Length - x)
-                Return ret
+                Return strFilename.Substring(x, strFilename.Length - x)
             End If
         Next
-        Return ret
+        Return ""
     End Function
 
     Private Sub setProgress(ByVal decCurrentBytes As Decimal, ByVal decTotalBytes As Decimal)
 
         Dim decPct As Decimal = (decCurrentBytes * 100) / decTotalBytes
-        Dim intPct As Integer
         If decPct < 0 Then decPct = 0
         If decPct > 100 Then decPct = 100
-        intPct = Convert.ToInt16(decPct)
-        progress.Value = intPct
+        progress.Value = Convert.ToInt32(decPct)
     End Sub
 
     Private Sub tbBufferSize_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBufferSize.Scroll
