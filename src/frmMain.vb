@@ -98,8 +98,6 @@ Public Class frmMain
                         'Abort?
                         If btnBegin.Text <> "Abort" Then
                             tLog("User aborted")
-                            origStream.Close()
-                            newStream.Close()
                             Exit Sub
                         End If
 
